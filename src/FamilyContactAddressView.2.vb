@@ -377,7 +377,7 @@ Partial Public Class FamilyContactAddressView
         End Get
 
     End Property
-    Protected Overrides Sub MakeReadOnly(ByVal value As Boolean)
+    Protected Overrides Sub MakeReadOnly(ByVal value As Boolean) Implements IFamilyContactAddressView.MakeReadOnly
         'Make address tab read only if user does not have security permissions to write
         MakePhysicalAddressReadOnly(value)
         MakeMailingAddressReadOnly(value)

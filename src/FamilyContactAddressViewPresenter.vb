@@ -467,10 +467,10 @@ Public Class FamilyContactAddressViewPresenter
             Dim oClosestAddress As cFamilyAddress = Nothing
             For Each RightAddress As cFamilyAddress In copyOfList
                 If endOnlastAddress <> (LeftAddress Is RightAddress) Then
-                    If endOnlastAddress <> RightAddress.EffectiveDt < LeftAddress.EffectiveDt Then
+                    If endOnlastAddress <> (RightAddress.EffectiveDt < LeftAddress.EffectiveDt) Then
                         If endOnlastAddress = (oClosestAddress Is Nothing) Then
                             oClosestAddress = RightAddress
-                        ElseIf endOnlastAddress <> oClosestAddress.EffectiveDt < RightAddress.EffectiveDt Then
+                        ElseIf endOnlastAddress <> (oClosestAddress.EffectiveDt < RightAddress.EffectiveDt) Then
                             oClosestAddress = RightAddress
                         End If
                     End If

@@ -1,0 +1,42 @@
+Namespace Global.TALMEBEX.Infrastructure.Layout
+
+    ''' <summary>
+    ''' Base of the screens the shell hosts: a header, the modified-by line, a focus sink, and
+    ''' the read-only and security hooks each screen fills in. Security is applied on load.
+    ''' </summary>
+    Public MustInherit Class BaseClass_Form
+        Inherits Form
+
+        Friend WithEvents lblmodifiedDate As Label
+        Friend WithEvents lblModifiedUser As Label
+        ''' <summary>
+        ''' Takes the focus away from the data fields, so pending edits are written back.
+        ''' </summary>
+        Friend WithEvents txtFocus As TextBox
+
+        ''' <summary>
+        ''' The title the shell shows for this screen.
+        ''' </summary>
+        Public Property HeaderText As String
+
+        Public Sub New()
+            Me.lblmodifiedDate = New Label()
+            Me.lblModifiedUser = New Label()
+            Me.txtFocus = New TextBox()
+            Me.txtFocus.Location = New Point(-100, -100)
+            Me.txtFocus.TabStop = False
+            Me.Controls.AddRange(New Windows.Forms.Control() {Me.lblmodifiedDate, Me.lblModifiedUser, Me.txtFocus})
+        End Sub
+
+        Protected MustOverride Sub MakeReadOnly(ByVal value As Boolean)
+
+        Protected MustOverride Sub SetSecurity()
+
+        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+            MyBase.OnLoad(e)
+            SetSecurity()
+        End Sub
+
+    End Class
+
+End Namespace
