@@ -34,6 +34,9 @@ Partial Public Class FamilyContactAddressView
 
         'Add any initialization after the InitializeComponent() call
         Me.TopLevel = False
+        ' Mono drops the residency DataMember over the design-time family type, so BindData
+        ' binds the family's residency list directly.
+        Me.bsResidency.DataSource = Nothing
 
     End Sub
 
@@ -99,6 +102,7 @@ Partial Public Class FamilyContactAddressView
         addressNavigatorMailing.ResetCurrent()
         addressNavigatorPhysical.ResetCurrent()
         Me.bsBenefitFamily.DataSource = _presenter.Data
+        Me.bsResidency.DataSource = _presenter.Data.cResidencyList
         Me.bsFamilyAddressPhysical.DataSource = _presenter.PhysicalAddresses
         Me.bsFamilyAddressMailing.DataSource = _presenter.MailingAddresses
         nvgResidency.BindingSource = bsResidency
@@ -118,6 +122,7 @@ Partial Public Class FamilyContactAddressView
         _presenter.Data.DefaultPhoneNumber = _presenter.AreaCodeDefault
 
         Me.bsBenefitFamily.DataSource = _presenter.Data
+        Me.bsResidency.DataSource = _presenter.Data.cResidencyList
 
         ' The selected record IDs are captured before the data sources are replaced, because
         ' assigning a new DataSource moves currency back to the first item. The loops below use

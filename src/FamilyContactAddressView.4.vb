@@ -85,12 +85,15 @@ Partial Public Class FamilyContactAddressView
     ''' row changes.
     ''' </summary>
     Private Sub bsFamilyAddressPhysical_PositionChanged(sender As System.Object, e As System.EventArgs) Handles bsFamilyAddressPhysical.PositionChanged
-
+        ' Mono raises this while InitializeComponent runs, before the presenter is set, and while a
+        ' new list comes in, before the position is on it.
+        If _presenter Is Nothing OrElse (bsFamilyAddressPhysical.Position < 0 AndAlso bsFamilyAddressPhysical.Count > 0) Then Return
         SetPhysicalAddressSecurity()
 
     End Sub
 
     Private Sub bsFamilyAddressMailing_PositionChanged(sender As System.Object, e As System.EventArgs) Handles bsFamilyAddressMailing.PositionChanged
+        If _presenter Is Nothing OrElse (bsFamilyAddressMailing.Position < 0 AndAlso bsFamilyAddressMailing.Count > 0) Then Return
         ' The End Date button is enabled only when editing is allowed and the selected row is the
         ' same object as the data's current mailing address. That address must also have no end
         ' date and an effective date of today or earlier. Only the date parts are compared, so the
@@ -290,7 +293,7 @@ Partial Public Class FamilyContactAddressView
     End Sub
 
     Private Sub bsResidency_PositionChanged(sender As Object, e As System.EventArgs) Handles bsResidency.PositionChanged
-
+        If _presenter Is Nothing OrElse (bsResidency.Position < 0 AndAlso bsResidency.Count > 0) Then Return
         SetResidencySecurity()
     End Sub
 

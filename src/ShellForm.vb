@@ -40,11 +40,13 @@ Public Class ShellForm
 
     Public Sub New()
         Me.Text = "Clinic Services"
-        Me.ClientSize = New Size(800, 700)
+        Me.ClientSize = New Size(960, 780)
         cboArea.DropDownStyle = ComboBoxStyle.DropDownList
+        cboArea.Width = 140
         cboArea.Items.AddRange(New Object() {HomeArea, "Family Intake"})
         cboArea.SelectedItem = HomeArea
-        Dim commands As New ToolStrip(btnSave, btnRefresh, btnClose, New ToolStripSeparator(), New ToolStripLabel("Area"), cboArea)
+        Dim commands As New ToolStrip()
+        commands.Items.AddRange(New ToolStripItem() {btnSave, btnRefresh, btnClose, New ToolStripSeparator(), New ToolStripLabel("Area"), cboArea})
         lblAlerts.Dock = DockStyle.Bottom
         lblAlerts.ForeColor = Color.DarkRed
         lstMessages.Dock = DockStyle.Bottom

@@ -55,7 +55,8 @@ Namespace Global.TALMEBEX.Infrastructure.Control
             dtpDate.Width = 95
             cboNavigator.DropDownStyle = ComboBoxStyle.DropDownList
             lblNavigatorLeft.TextAlign = ContentAlignment.MiddleRight
-            Dim tools As New ToolStrip(BindingNavigatorAddNewItem, BindingNavigatorEditItem, BindingNavigatorDeleteItem)
+            Dim tools As New ToolStrip()
+            tools.Items.AddRange(New ToolStripItem() {BindingNavigatorAddNewItem, BindingNavigatorEditItem, BindingNavigatorDeleteItem})
             tools.GripStyle = ToolStripGripStyle.Hidden
             tools.Dock = DockStyle.Fill
             Dim bar As Windows.Forms.Control() = {tools, btnPen, dtpDate, btnNext, cboNavigator, btnPrevious, lblNavigatorLeft}

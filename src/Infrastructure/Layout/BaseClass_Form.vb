@@ -34,7 +34,22 @@ Namespace Global.TALMEBEX.Infrastructure.Layout
 
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             MyBase.OnLoad(e)
+            AttachBindings(Me)
             SetSecurity()
+        End Sub
+
+        ''' <summary>
+        ''' Mono leaves some bindings in nested containers without their binding source; adding
+        ''' them again attaches them.
+        ''' </summary>
+        Private Shared Sub AttachBindings(ByVal parent As Windows.Forms.Control)
+            For Each child As Windows.Forms.Control In parent.Controls
+                For Each binding As Binding In child.DataBindings.Cast(Of Binding)().Where(Function(b) b.BindingManagerBase Is Nothing).ToList()
+                    child.DataBindings.Remove(binding)
+                    child.DataBindings.Add(binding)
+                Next
+                AttachBindings(child)
+            Next
         End Sub
 
     End Class
