@@ -35,6 +35,27 @@ Public Class Screen
         _dialogTimer.Start()
     End Sub
 
+    ''' <summary>
+    ''' The message area's lines.
+    ''' </summary>
+    Public ReadOnly Property Messages() As String()
+        Get
+            Return Shell.lstMessages.Items.Cast(Of String)().ToArray()
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Types into a box and leaves it, which writes the box to its bound data.
+    ''' </summary>
+    Public Shared Sub Type(ByVal box As Control, ByVal text As String)
+        box.Text = text
+        box.DataBindings("Text").WriteValue()
+    End Sub
+
+    Public Shared Function Choice(ByVal owner As Control, ByVal text As String) As RadioButton
+        Return AllControls(owner).OfType(Of RadioButton)().First(Function(r) r.Text = text)
+    End Function
+
     Public Shared Sub Click(ByVal dialog As Form, ByVal buttonText As String)
         AllControls(dialog).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = buttonText).PerformClick()
     End Sub

@@ -32,21 +32,43 @@ Namespace Global.TALMEBEX.Infrastructure.Layout
 
         Protected MustOverride Sub SetSecurity()
 
+        Private ReadOnly _bindings As New List(Of Binding)
+
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             MyBase.OnLoad(e)
             AttachBindings(Me)
+            For Each source As BindingSource In _bindings.Select(Function(b) b.DataSource).OfType(Of BindingSource)().Distinct().ToList()
+                AddHandler source.ListChanged, AddressOf OnBoundItemChanged
+            Next
             SetSecurity()
+        End Sub
+
+        ''' <summary>
+        ''' Mono neither shows a current record's changed property in the bound controls nor
+        ''' raises CurrentItemChanged for it; both are done here.
+        ''' </summary>
+        Private Sub OnBoundItemChanged(ByVal sender As Object, ByVal e As ListChangedEventArgs)
+            Dim source As BindingSource = CType(sender, BindingSource)
+            If e.ListChangedType = ListChangedType.ItemChanged AndAlso e.NewIndex = source.Position Then
+                For Each binding As Binding In _bindings.Where(Function(b) b.DataSource Is source).ToList()
+                    binding.ReadValue()
+                Next
+                GetType(BindingSource).GetMethod("OnCurrentItemChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(source, New Object() {EventArgs.Empty})
+            End If
         End Sub
 
         ''' <summary>
         ''' Mono leaves some bindings in nested containers without their binding source; adding
         ''' them again attaches them.
         ''' </summary>
-        Private Shared Sub AttachBindings(ByVal parent As Windows.Forms.Control)
+        Private Sub AttachBindings(ByVal parent As Windows.Forms.Control)
             For Each child As Windows.Forms.Control In parent.Controls
-                For Each binding As Binding In child.DataBindings.Cast(Of Binding)().Where(Function(b) b.BindingManagerBase Is Nothing).ToList()
-                    child.DataBindings.Remove(binding)
-                    child.DataBindings.Add(binding)
+                For Each binding As Binding In child.DataBindings.Cast(Of Binding)().ToList()
+                    If binding.BindingManagerBase Is Nothing Then
+                        child.DataBindings.Remove(binding)
+                        child.DataBindings.Add(binding)
+                    End If
+                    _bindings.Add(binding)
                 Next
                 AttachBindings(child)
             Next
