@@ -23,14 +23,14 @@ Public Class ContactTests
     Public Sub PhoneAndEmailMessagesShowAndClear()
         Using screen As New Screen()
             Dim view = screen.View
-            Screen.Type(view.txtHomePhone, "515555014")
-            Screen.Type(view.txtEmailAddress, "rivera@example")
+            screen.Enter(view.txtHomePhone, "515555014")
+            screen.Enter(view.txtEmailAddress, "rivera@example")
             Assert.Equal({"Primary Phone Number must have 10 digits.", "E-Mail Address is not a valid e-mail address."}, screen.Messages)
-            Screen.Type(view.txtHomePhone, "5551234")
-            Screen.Type(view.txtEmailAddress, "rivera@example.org")
+            screen.Enter(view.txtHomePhone, "5551234")
+            screen.Enter(view.txtEmailAddress, "rivera@example.org")
             Assert.Empty(screen.Messages)
             Assert.Equal("5155551234", screen.Presenter.Data.HomePhoneNumber)
-            Screen.Type(view.txtAltPhone, String.Empty)
+            screen.Enter(view.txtAltPhone, String.Empty)
             Assert.Equal(String.Empty, screen.Presenter.Data.AltPhoneNumber)
         End Using
     End Sub

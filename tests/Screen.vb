@@ -45,11 +45,21 @@ Public Class Screen
     End Property
 
     ''' <summary>
-    ''' Types into a box and leaves it, which writes the box to its bound data.
+    ''' Types into a box and leaves it, as a user does.
     ''' </summary>
-    Public Shared Sub Type(ByVal box As Control, ByVal text As String)
+    Public Sub Enter(ByVal box As Control, ByVal text As String)
+        box.Focus()
         box.Text = text
-        box.DataBindings("Text").WriteValue()
+        View.txtFocus.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Picks an entry of the chooser's list and confirms it.
+    ''' </summary>
+    Public Shared Sub Pick(ByVal dialog As Form, ByVal text As String)
+        Dim choices As ListBox = AllControls(dialog).OfType(Of ListBox)().First()
+        choices.SelectedIndex = choices.FindStringExact(text)
+        Click(dialog, "OK")
     End Sub
 
     Public Shared Function Choice(ByVal owner As Control, ByVal text As String) As RadioButton

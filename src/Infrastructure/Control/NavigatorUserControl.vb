@@ -15,10 +15,10 @@ Namespace Global.TALMEBEX.Infrastructure.Control
         Friend WithEvents BindingNavigatorAddNewItem As New ToolStripButton("Add", Glyph("+"))
         Friend WithEvents BindingNavigatorEditItem As New ToolStripButton("Edit", Glyph("E"))
         Friend WithEvents BindingNavigatorDeleteItem As New ToolStripButton("Delete", Glyph("X"))
-        Private WithEvents btnPrevious As New Button()
-        Private WithEvents btnNext As New Button()
-        Private WithEvents btnPen As New Button()
-        Private ReadOnly dtpDate As New DateTimePicker()
+        Friend WithEvents btnPrevious As New Button()
+        Friend WithEvents btnNext As New Button()
+        Friend WithEvents btnPen As New Button()
+        Friend ReadOnly dtpDate As New DateTimePicker()
         Private WithEvents _bindingSource As BindingSource
         Private _displayMember, _valueMember As String
         Private _showing As Boolean
