@@ -153,9 +153,10 @@ Namespace Global.TALMEBEX.Stubs
         ''' records count as saved: not new, not changed, and the deleted lists are emptied.
         ''' </summary>
         Public Function SaveBenefitFamily() As Boolean Implements IClinicServicesDataModuleService.SaveBenefitFamily
-            Dim records As New List(Of cEntityBase)
+            Dim records As New List(Of cEntityBase) From {_family}
             records.AddRange(_family.cFamilyAddressList)
             records.AddRange(_family.cResidencyList)
+            records.AddRange(_family.cSignatureImageList)
             If records.Any(Function(record) Not Validation.Validate(record).IsValid) Then
                 Return False
             End If
@@ -165,8 +166,6 @@ Namespace Global.TALMEBEX.Stubs
                     residency.ModifiedUserName = Environment.UserName
                 End If
             Next
-            records.Add(_family)
-            records.AddRange(_family.cSignatureImageList)
             For Each record As cEntityBase In records
                 record.isNew = False
                 record.isChanged = False

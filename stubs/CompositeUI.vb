@@ -197,7 +197,7 @@ Namespace Global.Microsoft.Practices.CompositeUI.EventBroker
                 Try
                     subscriber.Value.Value.Invoke(subscriber.Value.Key, New Object() {sender, e})
                 Catch ex As TargetInvocationException
-                    Throw ex.InnerException
+                    System.Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
                 End Try
             Next
         End Sub

@@ -39,7 +39,7 @@ Public Class AddressTests
             view.addressNavigatorPhysical.BindingNavigatorEditItem.PerformClick()
             screen.Enter(view.txtZipCodePhysical, "50309")
             Assert.Equal("Des Moines", view.txtCityPhysical.Text)
-            Assert.Equal({"Polk"}, view.cboCountyPhysical.Items.Cast(Of Object)().Select(Function(c) view.cboCountyPhysical.GetItemText(c)))
+            Assert.Equal({"Polk"}, Screen.Items(view.cboCountyPhysical))
             Assert.Equal("Iowa", view.cboStatePhysical.Text)
             screen.Answer(Sub(dialog) Screen.Pick(dialog, "Clive"))
             screen.Enter(view.txtZipCodePhysical, "50265")

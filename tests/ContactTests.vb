@@ -9,7 +9,7 @@ Public Class ContactTests
             Dim view = screen.View
             Assert.Equal("rivera.family@example.org", view.txtEmailAddress.Text)
             Assert.Equal("Spouse", view.cboAltPhoneOwner.Text)
-            Assert.Equal({"Self", "Spouse", "Relative"}, view.cboAltPhoneOwner.Items.Cast(Of Object)().Select(Function(c) view.cboAltPhoneOwner.GetItemText(c)))
+            Assert.Equal({"Self", "Spouse", "Relative"}, Screen.Items(view.cboAltPhoneOwner))
             Assert.False(view.chkDoNotSend.Checked)
             Assert.Equal("Story", view.cboCountyPhysical.Text)
             Assert.Equal("Polk", view.cboCountyMailing.Text)

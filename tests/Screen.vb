@@ -62,6 +62,18 @@ Public Class Screen
         Click(dialog, "OK")
     End Sub
 
+    ''' <summary>
+    ''' Picks an entry of a combo box, as a user does.
+    ''' </summary>
+    Public Shared Sub Choose(ByVal box As ComboBox, ByVal text As String)
+        box.SelectedIndex = box.FindStringExact(text)
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, New Object() {EventArgs.Empty})
+    End Sub
+
+    Public Shared Function Items(ByVal box As ComboBox) As String()
+        Return box.Items.Cast(Of Object)().Select(Function(item) box.GetItemText(item)).ToArray()
+    End Function
+
     Public Shared Function Choice(ByVal owner As Control, ByVal text As String) As RadioButton
         Return AllControls(owner).OfType(Of RadioButton)().First(Function(r) r.Text = text)
     End Function
