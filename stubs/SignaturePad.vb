@@ -39,7 +39,7 @@ Namespace Global.TALMEBEX.Stubs
             Me.Name = "SignaturePadDialog"
             Me.Text = "Signature Pad (" & request.LanguageCd & ")"
             Me.ClientSize = New Size(380, 220)
-            Dim prompt As New Label With {.Text = request.SignaturePadText, .Location = New Point(10, 8), .Size = New Size(360, 20)}
+            Dim prompt As New Label With {.Text = request.LanguageCd & ": " & request.SignaturePadText, .Location = New Point(220, 33), .Size = New Size(150, 20)}
             cboPersonType.DropDownStyle = ComboBoxStyle.DropDownList
             cboPersonType.Location = New Point(10, 30)
             cboPersonType.Width = 200

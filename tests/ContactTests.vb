@@ -16,6 +16,7 @@ Public Class ContactTests
             Assert.True(view.txtAddressLine1Physical.ReadOnly)
             Assert.True(view.txtAddressLine1Mailing.ReadOnly)
             Assert.True(view.cboProofOfResidency.ReadOnly)
+            Assert.False(view.addressNavigatorPhysical.btnPen.Enabled)
         End Using
     End Sub
 

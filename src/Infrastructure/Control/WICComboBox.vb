@@ -15,7 +15,7 @@ Namespace Global.TALMEBEX.Infrastructure.Control
         Private Const WM_MOUSEWHEEL As Integer = &H20A
 
         Private _myList, _myActiveList As IList
-        Private _readOnly As Boolean
+        Private _readOnly, _picked As Boolean
 
         Public Property AllowNull As Boolean
         Public Property Type As AcceptedType
@@ -81,10 +81,30 @@ Namespace Global.TALMEBEX.Infrastructure.Control
         End Sub
 
         Protected Overrides Sub OnSelectionChangeCommitted(ByVal e As EventArgs)
+            WriteBindings()
+            MyBase.OnSelectionChangeCommitted(e)
+        End Sub
+
+        ''' <summary>
+        ''' Mono commits no pick made with the keys; such a pick is written when the box is left.
+        ''' </summary>
+        Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
+            _picked = _picked OrElse Me.Focused
+            MyBase.OnSelectedIndexChanged(e)
+        End Sub
+
+        Protected Overrides Sub OnValidated(ByVal e As EventArgs)
+            If _picked Then
+                WriteBindings()
+            End If
+            MyBase.OnValidated(e)
+        End Sub
+
+        Private Sub WriteBindings()
+            _picked = False
             For Each binding As Binding In Me.DataBindings
                 binding.WriteValue()
             Next
-            MyBase.OnSelectionChangeCommitted(e)
         End Sub
 
         Protected Overrides Sub WndProc(ByRef m As Message)
