@@ -42,4 +42,46 @@ Public Class PresenterTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UpdateEndDatesKeepsAMailingEndDateAndNeverEndsBeforeTheStart()
+        Using screen As New Screen()
+            Dim presenter = screen.Presenter
+            Dim mailing As cFamilyAddress = presenter.MailingAddresses(0)
+            mailing.EndDt = New DateTimeOffset(#7/1/2025#)
+            presenter.CreateAddress("M").EffectiveDt = New DateTimeOffset(#8/1/2025#)
+            presenter.UpdateEndDates(presenter.MailingAddresses, "M")
+            Assert.Equal(#7/1/2025#, mailing.EndDt.Value.Date)
+            mailing.EndDt = Nothing
+            presenter.UpdateEndDates(presenter.MailingAddresses, "M")
+            Assert.Equal(#7/31/2025#, mailing.EndDt.Value.Date)
+            Dim current As cFamilyAddress = presenter.PhysicalAddresses(1)
+            presenter.CreateAddress("P").EffectiveDt = current.EffectiveDt
+            presenter.UpdateEndDates(presenter.PhysicalAddresses, "P")
+            Assert.Equal(current.EffectiveDt, current.EndDt.Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AddressAndResidencyRules()
+        Using screen As New Screen()
+            Dim presenter = screen.Presenter
+            Dim mailing As cFamilyAddress = presenter.CreateAddress("M")
+            mailing.EffectiveDt = New DateTimeOffset(#1/2/2026#)
+            Assert.False(presenter.Validate(mailing, presenter.MailingAddresses, "M"))
+            mailing.POBox = "55"
+            mailing.City = "Ames"
+            mailing.CountyNm = "Story"
+            mailing.ZipCode = "50010"
+            Assert.True(presenter.Validate(mailing, presenter.MailingAddresses, "M"))
+            Dim residency As cResidency = presenter.CreateResidency()
+            residency.ProofOfAddressCd = "AFFD"
+            Assert.False(presenter.Validate(residency))
+            residency.ProofOfAddressCd = "LEAS"
+            Assert.True(presenter.Validate(residency))
+            presenter.Validate(presenter.CreateAddress("P"), presenter.PhysicalAddresses, "P")
+            presenter.Validate()
+            Assert.Equal({"Please enter Physical Address Line 1, Physical City, Physical County, Physical ZIP Code."}, screen.Messages)
+        End Using
+    End Sub
+
 End Class

@@ -72,6 +72,17 @@ Public Class SaveTests
     End Sub
 
     <Fact>
+    Public Sub NavigatorsFollowPartialRights()
+        Using screen As New Screen("View,Add")
+            Dim view = screen.View
+            For Each navigator In {view.addressNavigatorPhysical, view.addressNavigatorMailing, view.nvgResidency}
+                Assert.True(navigator.NavigatorAddIsEnabled)
+                Assert.False(navigator.NavigatorEditIsEnabled Or navigator.NavigatorDeleteIsEnabled)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CloseTakesTheScreenAway()
         Using screen As New Screen()
             Dim view = screen.View
