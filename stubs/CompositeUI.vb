@@ -89,22 +89,23 @@ Namespace Global.Microsoft.Practices.CompositeUI
         End Function
     End Class
 
+    ''' <summary>
+    ''' The program has one WorkItem, the root; it hands itself to what asks for a WorkItem.
+    ''' </summary>
     Public Class WorkItem
-        Private ReadOnly _parent As WorkItem
         Public ReadOnly State As New State()
         Public ReadOnly Services As New ServiceCollection()
         Public ReadOnly Items As ItemCollection
         Friend ReadOnly Broker As New EventBroker.EventBrokerService()
 
-        Public Sub New(Optional ByVal parent As WorkItem = Nothing)
-            _parent = parent
+        Public Sub New()
             Items = New ItemCollection(Me)
             Services.Add(Of WorkItem)(Me)
         End Sub
 
         Public ReadOnly Property RootWorkItem() As WorkItem
             Get
-                Return If(_parent Is Nothing, Me, _parent.RootWorkItem)
+                Return Me
             End Get
         End Property
     End Class

@@ -10,8 +10,6 @@ Namespace Global.TALMEBEX.Infrastructure.Control
         Private _selected As Boolean?
         Private _showing As Boolean
 
-        Public Event SelectedChanged As EventHandler
-
         Public Property AllowNull As Boolean
         Public Property IsReadOnly As Boolean
         Public Property ActiveControl As Boolean
@@ -49,7 +47,6 @@ Namespace Global.TALMEBEX.Infrastructure.Control
                         binding.WriteValue()
                     End If
                 Next
-                RaiseEvent SelectedChanged(Me, EventArgs.Empty)
             End If
             MyBase.OnCheckedChanged(e)
         End Sub
