@@ -61,14 +61,15 @@ Namespace Global.TALMEBEX.CSViewModule
             Me.WorkItem.Items.Remove(Me)
         End Sub
 
-        Protected Overridable Function Save() As Boolean
-            Return SaveBenefitFamily()
-        End Function
+        ''' <summary>
+        ''' Each screen saves its own way; SaveBenefitFamily stores the family.
+        ''' </summary>
+        Protected MustOverride Function Save() As Boolean
 
-        Protected Overridable Sub OnRefreshFamily()
-            UpdateFamilyAlerts(FamilyAlertUpdateData.Residency)
-            UpdateFamilyAlerts(FamilyAlertUpdateData.Refugee)
-        End Sub
+        ''' <summary>
+        ''' Runs after the shell's Refresh has reloaded the family.
+        ''' </summary>
+        Protected MustOverride Sub OnRefreshFamily()
 
         ''' <summary>
         ''' The shell names the area it switches to (Data1) and whether that leaves this area
