@@ -51,7 +51,7 @@ Namespace Global.TALMEBEX.Stubs
             For Each county As String In matches.Select(Function(row) row(2)).Distinct()
                 lookUp.cCountyList.Add(New cCounty With {.CountyName = county})
             Next
-            For Each state As String() In matches.GroupBy(Function(row) row(3)).Select(Function(g) g.First())
+            For Each state As String() In OneRowAState(matches)
                 lookUp.cStateList.Add(New cState With {.StateAbbreviation = state(3), .StateName = state(4)})
             Next
             Return lookUp
@@ -59,10 +59,14 @@ Namespace Global.TALMEBEX.Stubs
 
         Public Function GetAllStates() As ClientList(Of cStateReadOnly) Implements IZipCodeService.GetAllStates
             Dim states As New ClientList(Of cStateReadOnly)
-            For Each state As String() In _rows.GroupBy(Function(row) row(3)).Select(Function(g) g.First())
+            For Each state As String() In OneRowAState(_rows)
                 states.Add(New cStateReadOnly With {.StateAbbreviation = state(3), .Name = state(4)})
             Next
             Return states
+        End Function
+
+        Private Shared Function OneRowAState(ByVal rows As List(Of String())) As IEnumerable(Of String())
+            Return rows.GroupBy(Function(row) row(3)).Select(Function(state) state.First())
         End Function
     End Class
 
@@ -153,10 +157,7 @@ Namespace Global.TALMEBEX.Stubs
         ''' records count as saved: not new, not changed, and the deleted lists are emptied.
         ''' </summary>
         Public Function SaveBenefitFamily() As Boolean Implements IClinicServicesDataModuleService.SaveBenefitFamily
-            Dim records As New List(Of cEntityBase) From {_family}
-            records.AddRange(_family.cFamilyAddressList)
-            records.AddRange(_family.cResidencyList)
-            records.AddRange(_family.cSignatureImageList)
+            Dim records As List(Of cEntityBase) = AllRecords(_family)
             If records.Any(Function(record) Not Validation.Validate(record).IsValid) Then
                 Return False
             End If
@@ -166,10 +167,7 @@ Namespace Global.TALMEBEX.Stubs
                     residency.ModifiedUserName = Environment.UserName
                 End If
             Next
-            For Each record As cEntityBase In records
-                record.isNew = False
-                record.isChanged = False
-            Next
+            MarkSaved(records)
             _family.cFamilyAddressDeletedList.Clear()
             _family.cResidencyDeletedList.Clear()
             _stored = Store(records)
@@ -178,6 +176,24 @@ Namespace Global.TALMEBEX.Stubs
 
         Public Sub RefreshBenefitFamily() Implements IClinicServicesDataModuleService.RefreshBenefitFamily
             _family = Load(_stored)
+        End Sub
+
+        ''' <summary>
+        ''' The family first, then its addresses, residency records and signature images.
+        ''' </summary>
+        Private Shared Function AllRecords(ByVal family As cBenefitFamily) As List(Of cEntityBase)
+            Dim records As New List(Of cEntityBase) From {family}
+            records.AddRange(family.cFamilyAddressList)
+            records.AddRange(family.cResidencyList)
+            records.AddRange(family.cSignatureImageList)
+            Return records
+        End Function
+
+        Private Shared Sub MarkSaved(ByVal records As List(Of cEntityBase))
+            For Each record As cEntityBase In records
+                record.isNew = False
+                record.isChanged = False
+            Next
         End Sub
 
         Private Shared Function Store(ByVal records As List(Of cEntityBase)) As String
@@ -213,16 +229,13 @@ Namespace Global.TALMEBEX.Stubs
                             record = New cSignatureImage(family.ID)
                             family.cSignatureImageList.Add(CType(record, cSignatureImage))
                     End Select
-                    record.isNew = False
                 ElseIf line.Contains("=") Then
                     Dim separator As Integer = line.IndexOf("="c)
                     Dim prop As PropertyDescriptor = TypeDescriptor.GetProperties(record)(line.Substring(0, separator))
                     prop.SetValue(record, ParseValue(line.Substring(separator + 1).TrimEnd(), prop.PropertyType))
                 End If
             Next
-            For Each entity As cEntityBase In New cEntityBase() {family}.Concat(family.cFamilyAddressList).Concat(family.cResidencyList).Concat(family.cSignatureImageList)
-                entity.isChanged = False
-            Next
+            MarkSaved(AllRecords(family))
             Return family
         End Function
 

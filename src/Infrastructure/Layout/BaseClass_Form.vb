@@ -33,6 +33,8 @@ Namespace Global.TALMEBEX.Infrastructure.Layout
         Protected MustOverride Sub SetSecurity()
 
         Private ReadOnly _bindings As New List(Of Binding)
+        Private Shared ReadOnly RaiseCurrentItemChanged As Reflection.MethodInfo = _
+            GetType(BindingSource).GetMethod("OnCurrentItemChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
 
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             MyBase.OnLoad(e)
@@ -53,7 +55,7 @@ Namespace Global.TALMEBEX.Infrastructure.Layout
                 For Each binding As Binding In _bindings.Where(Function(b) b.DataSource Is source).ToList()
                     binding.ReadValue()
                 Next
-                GetType(BindingSource).GetMethod("OnCurrentItemChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(source, New Object() {EventArgs.Empty})
+                RaiseCurrentItemChanged.Invoke(source, New Object() {EventArgs.Empty})
             End If
         End Sub
 
