@@ -70,9 +70,11 @@ Public Class ShellForm
 
     Private Sub CloseView(ByVal sender As Object, ByVal e As EventArgs)
         If _view IsNot Nothing Then
-            RaiseEvent CloseFamily(Me, EventArgs.Empty)
             _view.Close()
-            _view = Nothing
+            If _view.IsDisposed Then
+                RaiseEvent CloseFamily(Me, EventArgs.Empty)
+                _view = Nothing
+            End If
         End If
     End Sub
 

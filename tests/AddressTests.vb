@@ -105,6 +105,39 @@ Public Class AddressTests
     End Sub
 
     <Fact>
+    Public Sub AddAfterSaveAndRefreshStartsFromEmptyBoxes()
+        Using screen As New Screen()
+            Dim view = screen.View
+            view.addressNavigatorPhysical.BindingNavigatorAddNewItem.PerformClick()
+            screen.Enter(view.txtAddressLine1Physical, "77 Elm St")
+            screen.Enter(view.txtZipCodePhysical, "50309")
+            screen.Answer(Sub(dialog) Screen.Click(dialog, "OK"))
+            screen.Shell.btnSave.PerformClick()
+            screen.Shell.btnRefresh.PerformClick()
+            Assert.Equal("77 Elm St", view.txtAddressLine1Physical.Text)
+            view.addressNavigatorPhysical.BindingNavigatorAddNewItem.PerformClick()
+            Assert.Equal(String.Empty, view.txtAddressLine1Physical.Text)
+            Assert.True(String.IsNullOrEmpty(view.CurrentPhysicalAddress.StreetAddrLine1))
+            Assert.Contains("Please enter Physical Address Line 1, Physical City, Physical County, Physical ZIP Code.", screen.Messages)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DeletingTheOnlyMailingAddressEmptiesItsBoxes()
+        Using screen As New Screen()
+            Dim view = screen.View
+            screen.Answer(Sub(dialog) Screen.Click(dialog, "Yes"))
+            view.addressNavigatorMailing.BindingNavigatorDeleteItem.PerformClick()
+            For Each box As Control In {view.txtPOBoxMailing, view.txtCityMailing, view.cboStateMailing, view.txtZipCodeMailing, view.cboCountyMailing}
+                Assert.Equal(String.Empty, box.Text)
+            Next
+            screen.Shell.btnSave.PerformClick()
+            screen.Shell.btnRefresh.PerformClick()
+            Assert.Equal(String.Empty, view.cboStateMailing.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AddressFlagsAreStoredAndRefugeeRaisesTheAlert()
         Using screen As New Screen()
             Dim view = screen.View

@@ -83,10 +83,17 @@ Public Class SaveTests
     End Sub
 
     <Fact>
-    Public Sub CloseTakesTheScreenAway()
+    Public Sub CloseTakesTheScreenAwayWithAnAddressHalfEntered()
         Using screen As New Screen()
             Dim view = screen.View
             Dim mailing As BindingSource = view.bsFamilyAddressMailing
+            Dim keepOpen As FormClosingEventHandler = Sub(sender, e) e.Cancel = True
+            AddHandler view.FormClosing, keepOpen
+            screen.Shell.btnClose.PerformClick()
+            Assert.False(view.IsDisposed)
+            Assert.True(mailing.RaiseListChangedEvents)
+            RemoveHandler view.FormClosing, keepOpen
+            view.addressNavigatorPhysical.BindingNavigatorAddNewItem.PerformClick()
             screen.Shell.btnClose.PerformClick()
             Assert.True(view.IsDisposed)
             Assert.False(mailing.RaiseListChangedEvents)

@@ -87,8 +87,15 @@ Namespace Global.TALMEBEX.Infrastructure.Control
 
         ''' <summary>
         ''' Mono commits no pick made with the keys; such a pick is written when the box is left.
+        ''' Mono also selects a new list's first entry where the box is bound to no record; such a
+        ''' box shows nothing.
         ''' </summary>
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
+            If Me.SelectedIndex >= 0 AndAlso Me.DataBindings.Count > 0 AndAlso Me.DataBindings(0).BindingManagerBase IsNot Nothing _
+                    AndAlso Me.DataBindings(0).BindingManagerBase.Position < 0 Then
+                Me.SelectedIndex = -1
+                Return
+            End If
             _picked = _picked OrElse Me.Focused
             MyBase.OnSelectedIndexChanged(e)
         End Sub

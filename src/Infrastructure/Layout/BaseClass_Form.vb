@@ -35,14 +35,42 @@ Namespace Global.TALMEBEX.Infrastructure.Layout
         Private ReadOnly _bindings As New List(Of Binding)
         Private Shared ReadOnly RaiseCurrentItemChanged As Reflection.MethodInfo = _
             GetType(BindingSource).GetMethod("OnCurrentItemChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Private Shared ReadOnly ComponentEvents As Reflection.PropertyInfo = _
+            GetType(Component).GetProperty("Events", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Private Shared ReadOnly CurrentChangedKey As Object = _
+            GetType(BindingSource).GetField("CurrentChangedEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
 
         Protected Overrides Sub OnLoad(ByVal e As EventArgs)
             MyBase.OnLoad(e)
             AttachBindings(Me)
             For Each source As BindingSource In _bindings.Select(Function(b) b.DataSource).OfType(Of BindingSource)().Distinct().ToList()
                 AddHandler source.ListChanged, AddressOf OnBoundItemChanged
+                ' Mono raises CurrentChanged before the bound controls follow the new record, and a
+                ' control that loses the focus then writes the last record's value into the new
+                ' one; the controls are made to show it ahead of the screen's handlers.
+                Dim events As EventHandlerList = CType(ComponentEvents.GetValue(source, Nothing), EventHandlerList)
+                events(CurrentChangedKey) = [Delegate].Combine(New EventHandler(AddressOf ShowCurrent), events(CurrentChangedKey))
             Next
             SetSecurity()
+        End Sub
+
+        ''' <summary>
+        ''' Shows the current record in the bound controls. With none, Mono leaves the last
+        ''' record's values there, so the controls are emptied.
+        ''' </summary>
+        Private Sub ShowCurrent(ByVal sender As Object, ByVal e As EventArgs)
+            Dim source As BindingSource = CType(sender, BindingSource)
+            For Each binding As Binding In _bindings.Where(Function(b) b.DataSource Is source).ToList()
+                If source.Current Is Nothing AndAlso binding.PropertyName = "SelectedValue" Then
+                    ' Mono's SelectedValue takes no Nothing.
+                    CType(binding.Control, ListControl).SelectedIndex = -1
+                ElseIf source.Current Is Nothing Then
+                    Dim shown As PropertyDescriptor = TypeDescriptor.GetProperties(binding.Control)(binding.PropertyName)
+                    shown.SetValue(binding.Control, If(shown.PropertyType.IsValueType, Activator.CreateInstance(shown.PropertyType), Nothing))
+                Else
+                    binding.ReadValue()
+                End If
+            Next
         End Sub
 
         ''' <summary>
@@ -70,6 +98,9 @@ Namespace Global.TALMEBEX.Infrastructure.Layout
                         child.DataBindings.Remove(binding)
                         child.DataBindings.Add(binding)
                     End If
+                    ' Mono writes DBNull, which a String member refuses, for a control that shows
+                    ' nothing and then cancels its Validating, so leaving or closing is blocked.
+                    binding.DataSourceNullValue = Nothing
                     _bindings.Add(binding)
                 Next
                 AttachBindings(child)
