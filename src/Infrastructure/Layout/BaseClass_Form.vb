@@ -61,14 +61,14 @@ Namespace Global.TALMEBEX.Infrastructure.Layout
         Private Sub ShowCurrent(ByVal sender As Object, ByVal e As EventArgs)
             Dim source As BindingSource = CType(sender, BindingSource)
             For Each binding As Binding In _bindings.Where(Function(b) b.DataSource Is source).ToList()
-                If source.Current Is Nothing AndAlso binding.PropertyName = "SelectedValue" Then
+                If source.Current IsNot Nothing Then
+                    binding.ReadValue()
+                ElseIf binding.PropertyName = "SelectedValue" Then
                     ' Mono's SelectedValue takes no Nothing.
                     CType(binding.Control, ListControl).SelectedIndex = -1
-                ElseIf source.Current Is Nothing Then
+                Else
                     Dim shown As PropertyDescriptor = TypeDescriptor.GetProperties(binding.Control)(binding.PropertyName)
                     shown.SetValue(binding.Control, If(shown.PropertyType.IsValueType, Activator.CreateInstance(shown.PropertyType), Nothing))
-                Else
-                    binding.ReadValue()
                 End If
             Next
         End Sub
@@ -80,9 +80,7 @@ Namespace Global.TALMEBEX.Infrastructure.Layout
         Private Sub OnBoundItemChanged(ByVal sender As Object, ByVal e As ListChangedEventArgs)
             Dim source As BindingSource = CType(sender, BindingSource)
             If e.ListChangedType = ListChangedType.ItemChanged AndAlso e.NewIndex = source.Position Then
-                For Each binding As Binding In _bindings.Where(Function(b) b.DataSource Is source).ToList()
-                    binding.ReadValue()
-                Next
+                ShowCurrent(source, EventArgs.Empty)
                 RaiseCurrentItemChanged.Invoke(source, New Object() {EventArgs.Empty})
             End If
         End Sub
