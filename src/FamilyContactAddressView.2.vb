@@ -201,10 +201,9 @@ Partial Public Class FamilyContactAddressView
         Else
             SetDefaultDataSourceForState("M")
         End If
-        If _presenter.Data.cResidencyList.Count > 0 Then
+        If _presenter.Data.cResidencyList.Count > 0 AndAlso Not residencyID = Guid.Empty Then
             Me.bsResidency.MoveFirst()
-            ' Unlike the address scans, there is no empty-ID check here. The same last-record
-            ' outcome applies when nothing matches.
+            ' As in the address scans, an empty ID leaves currency on the first record.
             For count As Integer = 0 To _presenter.Data.cResidencyList.Count - 1
                 If CurrentResidency.ID = residencyID Then
                     Exit For

@@ -375,7 +375,7 @@ Public Class FamilyContactAddressViewPresenter
         'Family email address
         If Not String.IsNullOrEmpty(oBenefitFamily.EmailAddress) Then
 
-            Dim strEMailPatern As String = "^([a-zA-Z0-9_\-\.]+)@((\[[0-9]{1,3} \.[0-9]{1,3}\.[0-9]{1,3}\.)|(([a-zA-Z0-9\-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})(\]?)$"
+            Dim strEMailPatern As String = "^([a-zA-Z0-9_\-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([a-zA-Z0-9\-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})(\]?)$"
 
             If Not Regex.IsMatch(oBenefitFamily.EmailAddress, strEMailPatern) Then
                 inputFieldBuilder = New List(Of String)

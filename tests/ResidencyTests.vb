@@ -37,6 +37,10 @@ Public Class ResidencyTests
             Assert.Equal({"Confirm Deletion"}, screen.DialogTitles)
             Assert.Contains(added, screen.Presenter.Data.cResidencyDeletedList)
             Assert.DoesNotContain(added, screen.Presenter.Data.cResidencyList)
+            screen.Answer(Sub(dialog) Screen.Click(dialog, "Yes"))
+            view.nvgResidency.BindingNavigatorDeleteItem.PerformClick()
+            screen.Shell.btnRefresh.PerformClick()
+            Assert.Equal("Utility bill", view.cboProofOfResidency.Text)
         End Using
     End Sub
 

@@ -237,7 +237,9 @@ Namespace Global.TALMEBEX.Infrastructure.Control
                 If _bindingSource.Position < cboNavigator.Items.Count Then
                     cboNavigator.SelectedIndex = _bindingSource.Position
                 End If
-                If _bindingSource.Current IsNot Nothing AndAlso Not String.IsNullOrEmpty(_valueMember) Then
+                ' Mono raises ListChanged for a new list while the position of an empty one still
+                ' stands, and Current then throws; the PositionChanged that follows shows the date.
+                If _bindingSource.Position >= 0 AndAlso _bindingSource.Current IsNot Nothing AndAlso Not String.IsNullOrEmpty(_valueMember) Then
                     Dim value As Object = TypeDescriptor.GetProperties(_bindingSource.Current)(_valueMember).GetValue(_bindingSource.Current)
                     Dim day As Date = If(TypeOf value Is DateTimeOffset, CType(value, DateTimeOffset).Date, CDate(value))
                     If day >= dtpDate.MinDate Then
