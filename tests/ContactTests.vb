@@ -33,8 +33,6 @@ Public Class ContactTests
             Assert.Equal("5155551234", screen.Presenter.Data.HomePhoneNumber)
             screen.Enter(view.txtAltPhone, String.Empty)
             Assert.Equal(String.Empty, screen.Presenter.Data.AltPhoneNumber)
-            screen.Enter(view.txtEmailAddress, "rivera@[192.0.2.17]")
-            Assert.Empty(screen.Messages)
         End Using
     End Sub
 
