@@ -32,11 +32,9 @@ Partial Public Class FamilyContactAddressView
         Me.txtEmailAddress.ReadOnly = value
         Me.chkDoNotSend.Enabled = Not value
 
-        ' Both halves test HomePhoneAreaCd. With an area code, the primary controls follow the
-        ' lock state. Without one they are left unlocked, and their Enabled bindings from
-        ' OnLoad control them instead.
-        If (Not String.IsNullOrEmpty(_presenter.Data.HomePhoneAreaCd) AndAlso _
-            (Not String.IsNullOrEmpty(_presenter.Data.HomePhoneAreaCd))) Then
+        ' With an area code, the primary controls follow the lock state. Without one they are
+        ' left unlocked, and their Enabled bindings from OnLoad control them instead.
+        If Not String.IsNullOrEmpty(_presenter.Data.HomePhoneAreaCd) Then
             Me.rdoPrimary.ReadOnly = value
             Me.chkPrimaryCall.ReadOnly = value
             ' The text flag follows the lock state only while the primary radio is not set.
@@ -53,8 +51,7 @@ Partial Public Class FamilyContactAddressView
             Me.chkPrimaryText.ReadOnly = False
         End If
         ' Same rule as above for the alternate phone, keyed on AltPhoneAreaCd.
-        If (Not String.IsNullOrEmpty(_presenter.Data.AltPhoneAreaCd) AndAlso _
-            (Not String.IsNullOrEmpty(_presenter.Data.AltPhoneAreaCd))) Then
+        If Not String.IsNullOrEmpty(_presenter.Data.AltPhoneAreaCd) Then
             Me.rdoAlternate.ReadOnly = value
             Me.chkAlternateCall.ReadOnly = value
             If (Not (Me.rdoAlternate.NullableValue)) Then
@@ -187,7 +184,7 @@ Partial Public Class FamilyContactAddressView
         Me.cboProofOfResidency.ReadOnly = value
         ' Proof of residency is marked required only while editable. AffidavitReasonRequired
         ' receives the same lock flag, not its inverse.
-        Me._extBase.SetRequired(Me.lblProofOfAddress, Not value)
+        Me.extBase.SetRequired(Me.lblProofOfAddress, Not value)
         AffidavitReasonRequired(value)
     End Sub
 

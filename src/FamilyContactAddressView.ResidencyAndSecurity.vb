@@ -158,10 +158,10 @@ Partial Public Class FamilyContactAddressView
         If Not CurrentResidency Is Nothing Then
 
             If Not isReadOnly AndAlso (Not CurrentResidency.SI_ID.HasValue OrElse CurrentResidency.SI_ID.Equals(Guid.Empty)) Then
-                requireSignature = (Not String.IsNullOrWhiteSpace(CurrentResidency.ProofOfAddressCd) AndAlso CurrentResidency.ProofOfAddressCd.Trim.Equals("AFFD".Trim))
+                requireSignature = (Not String.IsNullOrWhiteSpace(CurrentResidency.ProofOfAddressCd) AndAlso CurrentResidency.ProofOfAddressCd.Trim.Equals("AFFD"))
             End If
 
-            requireAffidavitReason = (Not String.IsNullOrWhiteSpace(CurrentResidency.ProofOfAddressCd) AndAlso CurrentResidency.ProofOfAddressCd.Trim.Equals("AFFD".Trim))
+            requireAffidavitReason = (Not String.IsNullOrWhiteSpace(CurrentResidency.ProofOfAddressCd) AndAlso CurrentResidency.ProofOfAddressCd.Trim.Equals("AFFD"))
 
         End If
 
@@ -212,8 +212,7 @@ Partial Public Class FamilyContactAddressView
 
     Private Sub nvgResidency_DeleteItemClick(sender As System.Object, e As System.EventArgs) Handles nvgResidency.DeleteItemClick
 
-        Dim dataObject As String = "Residency"
-        If _presenter.ConfirmDeletion(dataObject) Then
+        If _presenter.ConfirmDeletion("Residency") Then
 
             SetFocus()
             ' This must run before the row is removed, because it looks up the image through
@@ -255,13 +254,13 @@ Partial Public Class FamilyContactAddressView
             Dim parameters As Hashtable = New Hashtable
 
             parameters.Add("ID", CurrentResidency.SI_ID)
-            Dim Rsig As cSignatureImage = _presenter.Data.cSignatureImageList.FindFirstInTheList(parameters)
+            Dim signatureImage As cSignatureImage = _presenter.Data.cSignatureImageList.FindFirstInTheList(parameters)
 
             ' Only a signature image created in this session is removed. Images that were already
             ' saved stay in the list.
-            If Not (Rsig Is Nothing) AndAlso Rsig.isNew Then
+            If Not (signatureImage Is Nothing) AndAlso signatureImage.isNew Then
                 'now remove this created sig image
-                _presenter.Data.cSignatureImageList.Remove(Rsig)
+                _presenter.Data.cSignatureImageList.Remove(signatureImage)
             End If
         End If
     End Sub
@@ -299,11 +298,9 @@ Partial Public Class FamilyContactAddressView
 
     Private Sub btnSignature_Click(sender As System.Object, e As System.EventArgs) Handles btnSignature.Click
 
-        Dim signatureResponse As New SignatureResponse
-
         ' The pad prompt defaults to "ENGL" when the family has no output language.
         Dim langCd As String = If(String.IsNullOrEmpty(_presenter.Data.OutputLanguageCd), "ENGL", _presenter.Data.OutputLanguageCd)
-        signatureResponse = _presenter.GetSignatureFromPad(GetSignatureRequest("RES", langCd))
+        Dim signatureResponse As SignatureResponse = _presenter.GetSignatureFromPad(GetSignatureRequest("RES", langCd))
 
         ' On success the signature is saved and the button is disabled. With no response or an
         ' error message, the button stays enabled so the capture can be retried.
