@@ -215,8 +215,7 @@ Public Class FamilyContactAddressViewPresenter
     ''' </summary>
     Public Function GetZipCode(ByVal zipCode As String, ByVal addressType As String) As cZipCodeLookUp
 
-        Dim objCZipCodeLookUp As New cZipCodeLookUp
-        objCZipCodeLookUp = _zipCodeService.GetZipCodeLookUp(Convert.ToInt32(zipCode))
+        Dim objCZipCodeLookUp As cZipCodeLookUp = _zipCodeService.GetZipCodeLookUp(Convert.ToInt32(zipCode))
         If addressType = "P" Then
             Me.PhysicalStateList = objCZipCodeLookUp.cStateList.ToArray()
             Me.PhysicalCountyList = objCZipCodeLookUp.cCountyList.ToArray()
@@ -300,17 +299,17 @@ Public Class FamilyContactAddressViewPresenter
     ''' </summary>
     Public ReadOnly Property HeadOfHouseHoldLabel() As String
         Get
-            Dim xValue As String = String.Empty
+            Dim label As String = String.Empty
             Dim oSystemParameter As SystemParameterController.Interface.BusinessEntities.cSystemParameter
             oSystemParameter = Me._systemParmService.GetSystemParameter("ClinicServices.HeadofHouseholdLabelToUse")
             If oSystemParameter IsNot Nothing Then
                 If String.IsNullOrEmpty(oSystemParameter.CharacterValue) Then
-                    xValue = "Endorser"
+                    label = "Endorser"
                 Else
-                    xValue = oSystemParameter.CharacterValue
+                    label = oSystemParameter.CharacterValue
                 End If
             End If
-            Return xValue
+            Return label
         End Get
     End Property
 
@@ -318,9 +317,7 @@ Public Class FamilyContactAddressViewPresenter
     ''' Passing True makes the lookup throw when no signature capture service is registered.
     ''' </summary>
     Public Function GetSignatureFromPad(ByVal request As SignatureCaptureController.Interface.BusinessEntities.SignatureRequest) As SignatureCaptureController.Interface.BusinessEntities.SignatureResponse
-        Dim response As New SignatureCaptureController.Interface.BusinessEntities.SignatureResponse
-        response = Me.WorkItem.Services.Get(Of SignatureCaptureController.Interface.Services.ISignatureCaptureService)(True).GetSignature(request)
-        Return response
+        Return Me.WorkItem.Services.Get(Of SignatureCaptureController.Interface.Services.ISignatureCaptureService)(True).GetSignature(request)
     End Function
 
 #End Region
@@ -342,9 +339,8 @@ Public Class FamilyContactAddressViewPresenter
     ''' Checks the family phone numbers and e-mail address and keeps the results for Validate().
     ''' The return value covers only these checks.
     ''' </summary>
-    Public Function Validate(ByVal listBenefitFamily As cBenefitFamily) As Boolean
+    Public Function Validate(ByVal oBenefitFamily As cBenefitFamily) As Boolean
         _benefitFamilyValidationResults = New ValidationResults
-        Dim oBenefitFamily As cBenefitFamily = listBenefitFamily
         Dim inputFieldBuilder As List(Of String)
 
         ' Family Home Phone
@@ -375,9 +371,9 @@ Public Class FamilyContactAddressViewPresenter
         'Family email address
         If Not String.IsNullOrEmpty(oBenefitFamily.EmailAddress) Then
 
-            Dim strEMailPatern As String = "^([a-zA-Z0-9_\-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([a-zA-Z0-9\-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})(\]?)$"
+            Dim strEMailPattern As String = "^([a-zA-Z0-9_\-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([a-zA-Z0-9\-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})(\]?)$"
 
-            If Not Regex.IsMatch(oBenefitFamily.EmailAddress, strEMailPatern) Then
+            If Not Regex.IsMatch(oBenefitFamily.EmailAddress, strEMailPattern) Then
                 inputFieldBuilder = New List(Of String)
                 inputFieldBuilder.Add("E-Mail Address")
                 Me._benefitFamilyValidationResults.AddResult(New Infrastructure.Interface.BusinessEntities.WICValidationResult(inputFieldBuilder, _
@@ -385,7 +381,6 @@ Public Class FamilyContactAddressViewPresenter
                                                         "E-Mail Address", Nothing, Nothing))
             End If
         End If
-        oBenefitFamily = Nothing
         Return Me._benefitFamilyValidationResults.IsValid
     End Function
 
@@ -451,7 +446,6 @@ Public Class FamilyContactAddressViewPresenter
     Public Sub UpdateEndDates(ByRef listFamilyAddress As ClientList(Of cFamilyAddress), _
             ByVal addressTypeCd As String)
 
-        Const endOnlastAddress = True
         Dim copyOfList As New ClientList(Of cFamilyAddress)
 
         For Each address As cFamilyAddress In listFamilyAddress
@@ -466,11 +460,11 @@ Public Class FamilyContactAddressViewPresenter
         For Each LeftAddress As cFamilyAddress In copyOfList
             Dim oClosestAddress As cFamilyAddress = Nothing
             For Each RightAddress As cFamilyAddress In copyOfList
-                If endOnlastAddress <> (LeftAddress Is RightAddress) Then
-                    If endOnlastAddress <> (RightAddress.EffectiveDt < LeftAddress.EffectiveDt) Then
-                        If endOnlastAddress = (oClosestAddress Is Nothing) Then
+                If LeftAddress IsNot RightAddress Then
+                    If RightAddress.EffectiveDt >= LeftAddress.EffectiveDt Then
+                        If oClosestAddress Is Nothing Then
                             oClosestAddress = RightAddress
-                        ElseIf endOnlastAddress <> (oClosestAddress.EffectiveDt < RightAddress.EffectiveDt) Then
+                        ElseIf oClosestAddress.EffectiveDt >= RightAddress.EffectiveDt Then
                             oClosestAddress = RightAddress
                         End If
                     End If
@@ -479,7 +473,7 @@ Public Class FamilyContactAddressViewPresenter
 
             ' With no other address to end against, a physical address only refreshes the
             ' residency alert and a mailing address is left alone.
-            If endOnlastAddress = (oClosestAddress Is Nothing) Then
+            If oClosestAddress Is Nothing Then
                 If LeftAddress.AddressTypeCd = "P" Then
                     Me.UpdateFamilyAlerts(Enumerations.FamilyAlertUpdateData.Residency)
                 End If
@@ -505,7 +499,7 @@ Public Class FamilyContactAddressViewPresenter
                     Me.UpdateFamilyAlerts(Enumerations.FamilyAlertUpdateData.Residency)
 
                 ElseIf String.Compare(LeftAddress.AddressTypeCd.Trim, _
-                                            "M".Trim, True) = 0 Then
+                                            "M", True) = 0 Then
                     ' Mailing addresses get an end date only when they have none; an existing
                     ' one is never moved.
                     If LeftAddress.EndDt Is Nothing Then
@@ -541,16 +535,16 @@ Public Class FamilyContactAddressViewPresenter
     ''' True only when all four parts are valid.
     ''' </summary>
     Public Function Validate() As Boolean
-        Dim benefitFamileValid As Boolean = True
+        Dim benefitFamilyValid As Boolean = True
         Dim physicalAddressValid As Boolean = True
         Dim mailingAddressValid As Boolean = True
-        Dim resideancyValid As Boolean = True
+        Dim residencyValid As Boolean = True
 
         _allValidationResults.Clear()
 
         If Not _benefitFamilyValidationResults Is Nothing Then
             _allValidationResults.Add(_benefitFamilyValidationResults)
-            benefitFamileValid = _benefitFamilyValidationResults.IsValid
+            benefitFamilyValid = _benefitFamilyValidationResults.IsValid
         End If
 
         If Not _physicalValidationResults Is Nothing Then
@@ -565,15 +559,15 @@ Public Class FamilyContactAddressViewPresenter
 
         If Not _residencyValidationResults Is Nothing Then
             _allValidationResults.Add(_residencyValidationResults)
-            resideancyValid = _residencyValidationResults.IsValid
+            residencyValid = _residencyValidationResults.IsValid
         End If
 
         DisplayErrorMessages(_allValidationResults)
 
-        If benefitFamileValid AndAlso _
+        If benefitFamilyValid AndAlso _
               physicalAddressValid AndAlso _
               mailingAddressValid Then
-            Return resideancyValid
+            Return residencyValid
         Else
             Return False
         End If
@@ -731,7 +725,7 @@ Public Class FamilyContactAddressViewPresenter
             End If
         Next
         If UCase(Me.UseVoterRegistration) = "YES" And addressAdded Then
-            System.Windows.Forms.MessageBox.Show(Me.WorkItem.Services.Get(Of ErrorMessageController.Interface.Services.IErrorMessageService)().GetErrorMessage(Convert.ToInt32("10001")).PublicErrorDc.ToString(), "Reminder", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
+            System.Windows.Forms.MessageBox.Show(Me.WorkItem.Services.Get(Of ErrorMessageController.Interface.Services.IErrorMessageService)().GetErrorMessage(10001).PublicErrorDc.ToString(), "Reminder", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
         End If
     End Sub
 
