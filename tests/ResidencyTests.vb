@@ -69,6 +69,10 @@ Public Class ResidencyTests
             Assert.Equal("Endorser", image.PersonType)
             Assert.NotEmpty(image.CapturedImage)
             Assert.False(view.btnSignature.Enabled)
+            Screen.Choose(view.cboAffidavitReason, "Newly arrived")
+            screen.Shell.btnSave.PerformClick()
+            view.nvgResidency.btnPrevious.PerformClick()
+            Assert.Equal(String.Empty, view.cboAffidavitReason.Text)
         End Using
     End Sub
 

@@ -65,6 +65,8 @@ Public Class SaveTests
             Assert.True(view.cboAltPhoneOwner.ReadOnly)
             Assert.False(view.chkDoNotSend.Enabled)
             Assert.False(view.btnEndDate.Enabled)
+            Screen.Choice(view.rdoPrimary, "Landline").PerformClick()
+            Assert.False(Screen.Choice(view.rdoPrimary, "Landline").Checked)
             For Each navigator In {view.addressNavigatorPhysical, view.addressNavigatorMailing, view.nvgResidency}
                 Assert.False(navigator.NavigatorAddIsEnabled Or navigator.NavigatorEditIsEnabled Or navigator.NavigatorDeleteIsEnabled)
             Next

@@ -61,6 +61,10 @@ Namespace Global.TALMEBEX.Infrastructure.Control
             Set(ByVal value As Object)
                 If value Is Nothing OrElse IsDBNull(value) OrElse (AllowNull AndAlso String.IsNullOrEmpty(value.ToString())) Then
                     Me.SelectedIndex = -1
+                    If Me.SelectedIndex >= 0 Then
+                        ' Mono moves the list's position from -1 to its first entry and selects that; from there -1 holds.
+                        Me.SelectedIndex = -1
+                    End If
                 Else
                     Me.SelectedValue = value
                 End If

@@ -58,6 +58,8 @@ Namespace Global.TALMEBEX.Infrastructure.Control
         End Property
 
         Private Sub OnChoiceClick(ByVal sender As Object, ByVal e As EventArgs)
+            ' Mono's RadioButton flips Checked on a click even with AutoCheck off; the stored value is shown again.
+            Me.NullableValue = _value
             If Me.ReadOnly Then
                 Return
             End If
